@@ -1,0 +1,68 @@
+Imports System.Threading
+
+Public Class CPowerMeterDummy
+        Inherits CPowerMeterBase
+
+#Region "Methods"
+        '''<summary>reads the data from the HW and stores it in the internal variables</summary>
+        Public Overrides Sub run()
+            Logging.logEntry(Me, "run")
+
+            Dim power_ACC As Single
+            While Not m_stopReadThread
+                Try
+                    ' read acutal values
+                    Dim speed As Single = 10.0 + Rnd() * 5.0
+                    Dim temp As Single = Rnd() * 20.0
+
+                    Dim average As Single = Rnd() * 300.0
+                    Dim actual As Single = Rnd() * 1000.0
+                    Dim ref As Single = Rnd() * 500.0
+
+                    For Each listener In getListeners()
+                        listener.processData(speed, temp, average, actual, ref, power_ACC)
+                    Next
+
+                    Thread.Sleep(1000)
+                Catch ex As ThreadInterruptedException
+                    Logging.logException(Me, "run", ex)
+                    ' An interrupt during the sleep ends the loop, while any other exception
+                    ' leaves run.
+                    m_stopReadThread = True
+                End Try
+            End While
+
+            Logging.logExit(Me, "run")
+        End Sub
+
+        Public Overrides Sub startPort()
+            Logging.logEntry(Me, "startPort")
+
+            MyBase.startPort()
+            ' Cleared first so that the loop does not exit at once after an earlier stop.
+            m_stopReadThread = False
+            If Not isReadThreadRunning() Then
+                ReadThread.Start()
+            End If
+
+            Logging.logExit(Me, "startPort")
+        End Sub
+
+
+        '''<summary>stops the read thread</summary>
+        Public Overrides Sub stopPort()
+            Logging.logEntry(Me, "stopPort")
+
+            m_stopReadThread = True
+            ' The flag is checked once per pass, so this wait can last about a second.
+            Do While isReadThreadRunning()
+                Logging.logText(Me, "stopPort", "waiting for thread termination " & ReadThread.ThreadState)
+                Thread.Sleep(100)
+            Loop
+
+            Logging.logExit(Me, "stopPort")
+        End Sub
+
+#End Region
+
+    End Class

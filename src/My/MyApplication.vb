@@ -1,0 +1,21 @@
+Namespace My
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' Raised after the main form closes, as set by ShutdownStyle; only logs.
+        ''' </summary>
+        Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shutdown
+            Logging.logEntry(Me, "MyApplication_Shutdown")
+            Logging.logExit(Me, "MyApplication_Shutdown")
+        End Sub
+
+        ''' <summary>
+        ''' Runs before the main form is created; only logs.
+        ''' </summary>
+        Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            Logging.logEntry(Me, "MyApplication_Startup")
+            Logging.logExit(Me, "MyApplication_Startup")
+        End Sub
+
+    End Class
+End Namespace

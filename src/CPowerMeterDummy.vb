@@ -19,9 +19,10 @@ Public Class CPowerMeterDummy
                     Dim actual As Single = Rnd() * 1000.0
                     Dim ref As Single = Rnd() * 500.0
 
-                    For Each listener In getListeners()
-                        listener.processData(speed, temp, average, actual, ref, power_ACC)
-                    Next
+                    Dim listeners As Collections.IEnumerator = getListeners()
+                    While listeners.MoveNext()
+                        listeners.Current.processData(speed, temp, average, actual, ref, power_ACC)
+                    End While
 
                     Thread.Sleep(1000)
                 Catch ex As ThreadInterruptedException

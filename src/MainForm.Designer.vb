@@ -46,6 +46,7 @@ Partial Class MainForm
 		Me.lblAH.TabIndex = 35
 		Me.lblAH.Text = "???"
 		Me.lblAH.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+		Me.lblAH.UseCompatibleTextRendering = True
 		'
 		'lblKWH
 		'
@@ -60,6 +61,7 @@ Partial Class MainForm
 		Me.lblKWH.TabIndex = 33
 		Me.lblKWH.Text = "???"
 		Me.lblKWH.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+		Me.lblKWH.UseCompatibleTextRendering = True
 		'
 		'lblP
 		'
@@ -74,6 +76,7 @@ Partial Class MainForm
 		Me.lblP.TabIndex = 29
 		Me.lblP.Text = "???"
 		Me.lblP.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+		Me.lblP.UseCompatibleTextRendering = True
 		'
 		'lblI
 		'
@@ -88,6 +91,7 @@ Partial Class MainForm
 		Me.lblI.TabIndex = 28
 		Me.lblI.Text = "???"
 		Me.lblI.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+		Me.lblI.UseCompatibleTextRendering = True
 		'
 		'lblU
 		'
@@ -102,6 +106,7 @@ Partial Class MainForm
 		Me.lblU.TabIndex = 27
 		Me.lblU.Text = "???"
 		Me.lblU.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+		Me.lblU.UseCompatibleTextRendering = True
 		'
 		'cmdSettings
 		'

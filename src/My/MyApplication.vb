@@ -2,11 +2,12 @@ Namespace My
     Partial Friend Class MyApplication
 
         ''' <summary>
-        ''' Raised after the main form closes, as set by ShutdownStyle; only logs.
+        ''' Raised after the main form closes, as set by ShutdownStyle; logs and writes the log out.
         ''' </summary>
         Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shutdown
             Logging.logEntry(Me, "MyApplication_Shutdown")
             Logging.logExit(Me, "MyApplication_Shutdown")
+            My.Application.Log.DefaultFileLogWriter.Flush()
         End Sub
 
         ''' <summary>

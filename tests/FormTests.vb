@@ -1,0 +1,64 @@
+Imports System.Windows.Forms
+
+Public Class FormTests
+
+	<Fact>
+	Public Sub ProcessDataFillsAndChainsTheLabels()
+		Using form As New ShackControllerSmall.MainForm()
+			form.processData(1.5F, 2.254F, 3.4F, 4.5F, 5.0F, 99.0F)
+
+			Assert.Equal({"1.50 V", "2.25 A", "3 W", "4.500 kWh", "5.000 Ah"},
+						 {form.lblU.Text, form.lblI.Text, form.lblP.Text, form.lblKWH.Text, form.lblAH.Text})
+			Assert.Equal(form.lblU.Right + 8, form.lblI.Left)
+			Assert.Equal(form.lblI.Right + 8, form.lblP.Left)
+			Assert.Equal(form.lblP.Right + 8, form.lblKWH.Left)
+			Assert.Equal(form.lblKWH.Right + 8, form.lblAH.Left)
+			Assert.Equal(form.lblAH.Right + 8, form.cmdSettings.Left)
+		End Using
+	End Sub
+
+	''' <summary>Opens the dialog as MainForm does and lets act edit and close it.</summary>
+	Private Function RunDialog(ByVal act As Action(Of ShackControllerSmall.dlgSettings)) As DialogResult
+		Using dlg As New ShackControllerSmall.dlgSettings()
+			AddHandler dlg.Shown, Sub()
+									  act(dlg)
+									  ' A dialog that the click did not close fails the test instead of hanging it.
+									  If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
+								  End Sub
+			Return dlg.ShowDialog()
+		End Using
+	End Function
+
+	<Fact>
+	Public Sub DialogOkStoresAndCancelLeavesSettings()
+		Dim settings = ShackControllerSmall.My.MySettings.Default
+		settings.PowerMeter_COM = "/dev/ttyS0"
+		settings.PowerMeter_BAUD = 9600
+		settings.Transparenz = 50
+		Dim shown As String = Nothing
+		Dim edit = Sub(dlg As ShackControllerSmall.dlgSettings)
+					   shown = dlg.txtCOM.Text & " " & dlg.numBAUD.Value & " " & dlg.numTransparenz.Value
+					   dlg.txtCOM.Text = "/dev/ttyUSB1"
+					   dlg.numBAUD.Value = 19200
+					   dlg.numTransparenz.Value = 80
+				   End Sub
+
+		Assert.Equal(DialogResult.Cancel, RunDialog(Sub(dlg)
+														edit(dlg)
+														dlg.Cancel_Button.PerformClick()
+													End Sub))
+		Assert.Equal("/dev/ttyS0 9600 50", shown)
+		Assert.Equal("/dev/ttyS0", settings.PowerMeter_COM)
+		Assert.Equal(9600, settings.PowerMeter_BAUD)
+		Assert.Equal(50, settings.Transparenz)
+
+		Assert.Equal(DialogResult.OK, RunDialog(Sub(dlg)
+													edit(dlg)
+													dlg.OK_Button.PerformClick()
+												End Sub))
+		Assert.Equal("/dev/ttyUSB1", settings.PowerMeter_COM)
+		Assert.Equal(19200, settings.PowerMeter_BAUD)
+		Assert.Equal(80, settings.Transparenz)
+	End Sub
+
+End Class

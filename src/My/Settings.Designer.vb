@@ -105,7 +105,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("ShackControllerSmall.CPowerMeter")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ShackControllerSmall.CPowerMeterVALRITRO")>  _
         Public Property PowerMeter_ClassName() As String
             Get
                 Return CType(Me("PowerMeter_ClassName"),String)

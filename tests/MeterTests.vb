@@ -36,14 +36,43 @@ Public Class MeterTests
 	End Sub
 
 	<Fact>
-	Public Sub FactoryFallsBackToSimulatorAndRemembersIt()
+	Public Sub FactoryLoadsTheConfiguredMeterElseTheSimulator()
 		Dim settings = ShackControllerSmall.My.MySettings.Default
+		settings.PowerMeter_ClassName = settings.Properties("PowerMeter_ClassName").DefaultValue
+		Assert.IsType(Of ShackControllerSmall.CPowerMeterVALRITRO)(ShackControllerSmall.CPowerMeterFactory.createInstance())
+
 		settings.PowerMeter_ClassName = "ShackControllerSmall.NoSuchMeter"
-
-		Dim meter = ShackControllerSmall.CPowerMeterFactory.createInstance()
-
-		Assert.IsType(Of ShackControllerSmall.CPowerMeterDummy)(meter)
+		Assert.IsType(Of ShackControllerSmall.CPowerMeterDummy)(ShackControllerSmall.CPowerMeterFactory.createInstance())
 		Assert.Equal("ShackControllerSmall.CPowerMeterDummy", settings.PowerMeter_ClassName)
+	End Sub
+
+	''' <summary>Feeds text to the serial meter's parser as its read thread does.</summary>
+	Private Function Parse(ByVal text As String) As Collections.Generic.List(Of Single())
+		Dim meter As New ShackControllerSmall.CPowerMeterVALRITRO()
+		Dim listener As New RecordingListener()
+		' The parser's state is Shared: a line feed ends whatever an earlier test left open.
+		meter.processChar(vbLf)
+		meter.addListener(listener)
+		For Each c As Char In text
+			meter.processChar(c)
+		Next
+		Return listener.Readings
+	End Function
+
+	<Fact>
+	Public Sub SerialFramesReachTheListenerInOrder()
+		Dim readings = Parse("ju;nk/x;1.5;2.25;3;4.5;5;6" & vbLf & "/x;1;2;3;4;5" & vbLf & "/x;1;2;3;4;5;6;7" & vbLf)
+
+		Assert.Equal(1, readings.Count)
+		Assert.Equal(New Single() {1.5F, 2.25F, 3.0F, 4.5F, 5.0F, 6.0F}, readings(0))
+	End Sub
+
+	<Fact>
+	Public Sub SerialFrameLongerThanTheBufferIsDropped()
+		Dim readings = Parse("/" & New String("9"c, 100) & ";1;2;3;4;5;6" & vbLf & "/x;7;8;9;10;11;12" & vbLf)
+
+		Assert.Equal(1, readings.Count)
+		Assert.Equal(7.0F, readings(0)(0))
 	End Sub
 
 End Class

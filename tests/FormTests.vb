@@ -17,16 +17,22 @@ Public Class FormTests
 		End Using
 	End Sub
 
-	''' <summary>Opens the dialog as MainForm does and lets act edit and close it.</summary>
-	Private Function RunDialog(ByVal act As Action(Of ShackControllerSmall.dlgSettings)) As DialogResult
+	''' <summary>Opens the dialog as MainForm does, notes the values it shows, edits them and clicks the chosen button.</summary>
+	Private Function RunDialog(ByVal button As Func(Of ShackControllerSmall.dlgSettings, Button), ByRef shown As String) As DialogResult
+		Dim seen As String = Nothing
 		Using dlg As New ShackControllerSmall.dlgSettings()
 			AddHandler dlg.Shown, Sub()
-									  act(dlg)
+									  seen = dlg.txtCOM.Text & " " & dlg.numBAUD.Value & " " & dlg.numTransparenz.Value
+									  dlg.txtCOM.Text = "/dev/ttyUSB1"
+									  dlg.numBAUD.Value = 19200
+									  dlg.numTransparenz.Value = 80
+									  button(dlg).PerformClick()
 									  ' A dialog that the click did not close fails the test instead of hanging it.
 									  If dlg.DialogResult = DialogResult.None Then dlg.DialogResult = DialogResult.Abort
 								  End Sub
-			Return dlg.ShowDialog()
+			RunDialog = dlg.ShowDialog()
 		End Using
+		shown = seen
 	End Function
 
 	<Fact>
@@ -36,26 +42,14 @@ Public Class FormTests
 		settings.PowerMeter_BAUD = 9600
 		settings.Transparenz = 50
 		Dim shown As String = Nothing
-		Dim edit = Sub(dlg As ShackControllerSmall.dlgSettings)
-					   shown = dlg.txtCOM.Text & " " & dlg.numBAUD.Value & " " & dlg.numTransparenz.Value
-					   dlg.txtCOM.Text = "/dev/ttyUSB1"
-					   dlg.numBAUD.Value = 19200
-					   dlg.numTransparenz.Value = 80
-				   End Sub
 
-		Assert.Equal(DialogResult.Cancel, RunDialog(Sub(dlg)
-														edit(dlg)
-														dlg.Cancel_Button.PerformClick()
-													End Sub))
+		Assert.Equal(DialogResult.Cancel, RunDialog(Function(dlg) dlg.Cancel_Button, shown))
 		Assert.Equal("/dev/ttyS0 9600 50", shown)
 		Assert.Equal("/dev/ttyS0", settings.PowerMeter_COM)
 		Assert.Equal(9600, settings.PowerMeter_BAUD)
 		Assert.Equal(50, settings.Transparenz)
 
-		Assert.Equal(DialogResult.OK, RunDialog(Sub(dlg)
-													edit(dlg)
-													dlg.OK_Button.PerformClick()
-												End Sub))
+		Assert.Equal(DialogResult.OK, RunDialog(Function(dlg) dlg.OK_Button, shown))
 		Assert.Equal("/dev/ttyUSB1", settings.PowerMeter_COM)
 		Assert.Equal(19200, settings.PowerMeter_BAUD)
 		Assert.Equal(80, settings.Transparenz)

@@ -63,8 +63,8 @@ Public Class CPowerMeterBase
 
         ' ... setup the thread
         m_listeners = New CPowerMeter_Listeners
-        ' run is overridable, so the thread executes the subclass's run. One thread object is
-        ' created per instance.
+        ' run is overridable, so the thread executes the subclass's run. startPort makes a new
+        ' thread for each start, as a thread runs only once.
         m_readThread = New Threading.Thread(AddressOf Me.run)
     End Sub
     Public Overridable Sub run()
@@ -82,17 +82,23 @@ Public Class CPowerMeterBase
     End Sub
     Public Sub addListener(ByVal li As IPowerMeter_Listener)
         Logging.logEntry(Me, "addListener")
-        m_listeners.Add(li)
+        SyncLock m_listeners
+            m_listeners.Add(li)
+        End SyncLock
         Logging.logExit(Me, "addListener")
     End Sub
     Public Sub removeListener(ByVal li As IPowerMeter_Listener)
         Logging.logEntry(Me, "removeListener")
-        m_listeners.Remove(li)
+        SyncLock m_listeners
+            m_listeners.Remove(li)
+        End SyncLock
         Logging.logExit(Me, "removeListener")
     End Sub
     Public Function getListeners() As Collections.IEnumerator
-        ' The enumerator walks the live list; adding or removing a listener during a walk makes
-        ' MoveNext throw.
-        Return m_listeners.GetEnumerator
+        ' The enumerator walks a copy of the list, so a listener may be added or removed during a
+        ' walk; one removed then still gets that walk's reading.
+        SyncLock m_listeners
+            Return New Collections.ArrayList(m_listeners).GetEnumerator
+        End SyncLock
     End Function
 End Class

@@ -43,6 +43,7 @@ Public Class CPowerMeterDummy
             ' Cleared first so that the loop does not exit at once after an earlier stop.
             m_stopReadThread = False
             If Not isReadThreadRunning() Then
+                ReadThread = New Thread(AddressOf run)
                 ReadThread.Start()
             End If
 

@@ -149,7 +149,7 @@ Public Class CPowerMeterVALRITRO
         '
         m_stopReadThread = False
         If Not isReadThreadRunning() Then
-
+            ReadThread = New Thread(AddressOf run)
             ReadThread.Start()
         End If
         Logging.logExit(Me, "startPort")

@@ -6,11 +6,14 @@ Friend Class RecordingListener
 	Implements ShackControllerSmall.IPowerMeter_Listener
 
 	Public ReadOnly Readings As New Collections.Generic.List(Of Single())
+	''' <summary>Runs after each reading is recorded, when set.</summary>
+	Public AfterReading As Action
 
 	Public Function processData(ByVal U As Single, ByVal I As Single, ByVal P As Single, ByVal kWh As Single, ByVal Ah As Single, ByVal temp As Single) As Boolean Implements ShackControllerSmall.IPowerMeter_Listener.processData
 		SyncLock Readings
 			Readings.Add(New Single() {U, I, P, kWh, Ah, temp})
 		End SyncLock
+		If AfterReading IsNot Nothing Then AfterReading()
 		Return True
 	End Function
 End Class
@@ -22,16 +25,19 @@ Public Class MeterTests
 		Dim meter As New ShackControllerSmall.CPowerMeterDummy()
 		Dim listener As New RecordingListener()
 		meter.addListener(listener)
-		meter.startPort()
-		Dim waited As Integer = 0
-		While listener.Readings.Count = 0 AndAlso waited < 5000
-			Threading.Thread.Sleep(50)
-			waited += 50
-		End While
-		meter.stopPort()
+		' Started again after a stop, the meter reads again.
+		For run As Integer = 1 To 2
+			meter.startPort()
+			Dim waited As Integer = 0
+			While listener.Readings.Count < run AndAlso waited < 5000
+				Threading.Thread.Sleep(50)
+				waited += 50
+			End While
+			meter.stopPort()
+		Next
 
 		Assert.False(meter.isReadThreadRunning())
-		Assert.NotEmpty(listener.Readings)
+		Assert.True(listener.Readings.Count >= 2)
 		Assert.InRange(listener.Readings(0)(0), 10.0F, 15.0F)
 	End Sub
 
@@ -73,6 +79,23 @@ Public Class MeterTests
 
 		Assert.Equal(1, readings.Count)
 		Assert.Equal(7.0F, readings(0)(0))
+	End Sub
+
+	<Fact>
+	Public Sub ListenerRemovedDuringAFrameLeavesTheOthersTheirReading()
+		Dim meter As New ShackControllerSmall.CPowerMeterVALRITRO()
+		Dim first As New RecordingListener()
+		Dim second As New RecordingListener()
+		meter.processChar(vbLf)
+		meter.addListener(first)
+		meter.addListener(second)
+		first.AfterReading = Sub() meter.removeListener(first)
+		For Each c As Char In "/x;1;2;3;4;5;6" & vbLf
+			meter.processChar(c)
+		Next
+
+		Assert.Single(first.Readings)
+		Assert.Single(second.Readings)
 	End Sub
 
 End Class

@@ -26,8 +26,8 @@ Public Class MainForm
 	End Sub
 
 	Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		' processData sets label text directly; this turns off the check that throws when controls
-		' are touched from another thread.
+		' This turns off the check that throws when controls are touched from another thread;
+		' processData moves readings from a meter's read thread onto the form's thread.
 		CheckForIllegalCrossThreadCalls = False
 
 		powermeter = CPowerMeterFactory.createInstance()
@@ -43,6 +43,12 @@ Public Class MainForm
 	End Sub
 
 	Public Function processData(ByVal U As Single, ByVal I As Single, ByVal P As Single, ByVal kWh As Single, ByVal Ah As Single, ByVal temp As Single) As Boolean Implements ShackControllerSmall.IPowerMeter_Listener.processData
+		If Me.InvokeRequired Then
+			' Called on a meter's read thread: the labels change on the form's thread, without
+			' waiting, since stopPort on that thread waits for the read thread to end.
+			Me.BeginInvoke(New Func(Of Single, Single, Single, Single, Single, Single, Boolean)(AddressOf processData), U, I, P, kWh, Ah, temp)
+			Exit Function
+		End If
 		' For example, 3.456 shows as "3.46 A".
 		Me.lblI.Text = Format(I, "##0.00 A")
 		Me.lblU.Text = Format(U, "##0.00 V")
@@ -73,6 +79,7 @@ Public Class MainForm
 
 			Me.Opacity = My.Settings.Transparenz / 100.0
 		End If
+		f.Dispose()
 	End Sub
 
 	''' <summary>

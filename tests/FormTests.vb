@@ -14,6 +14,23 @@ Public Class FormTests
 			Assert.Equal(form.lblP.Right + 8, form.lblKWH.Left)
 			Assert.Equal(form.lblKWH.Right + 8, form.lblAH.Left)
 			Assert.Equal(form.lblAH.Right + 8, form.cmdSettings.Left)
+
+			' A meter hands readings on from its read thread; the labels change on the form's thread,
+			' the one that made its handle, as showing it does.
+			Dim handle As IntPtr = form.Handle
+			Dim changedOn As Integer = 0
+			AddHandler form.lblU.TextChanged, Sub() changedOn = Threading.Thread.CurrentThread.ManagedThreadId
+			Dim reader As New Threading.Thread(Sub() form.processData(7.0F, 0, 0, 0, 0, 0))
+			reader.Start()
+			reader.Join()
+			Dim waited As Integer = 0
+			While changedOn = 0 AndAlso waited < 2000
+				Application.DoEvents()
+				Threading.Thread.Sleep(10)
+				waited += 10
+			End While
+			Assert.Equal("7.00 V", form.lblU.Text)
+			Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, changedOn)
 		End Using
 	End Sub
 

@@ -8,16 +8,14 @@ Public Class CPowerMeterFactory
 
         Dim meterInstance As CPowerMeterBase
         Try
-            Dim buffer As Object
             Dim meterClassName As String = My.Settings.PowerMeter_ClassName
 
             Logging.logText("CMeterFactory", "createInstance", "Try to load [" & meterClassName & "]")
             ' The type is looked up in the executing assembly, so the setting needs the
             ' namespace-qualified class name.
-            buffer = Activator.CreateInstance(Nothing, meterClassName).Unwrap()
-            ' A type not derived from CPowerMeterBase fails this conversion and also falls back to
+            ' A type not derived from CPowerMeterBase fails the conversion and also falls back to
             ' the simulator.
-            meterInstance = buffer
+            meterInstance = Activator.CreateInstance(Nothing, meterClassName).Unwrap()
         Catch ex As Exception
             Logging.logException("CMeterFactory", "createInstance", ex)
             meterInstance = New CPowerMeterDummy

@@ -13,7 +13,7 @@ Public Class CPowerMeterVALRITRO
     Const CMD_DEL As Char = ";"
     Const CMD_END As Char = vbLf
     ''' <summary>
-    ''' Longest frame body kept, in characters; stopPort also reuses it as a 100 ms polling wait.
+    ''' Longest frame body kept, in characters.
     ''' </summary>
     Const BUFFER_LEN As Integer = 100
 
@@ -172,14 +172,14 @@ error_occured:
         While isReadThreadRunning()
             Logging.logText(Me, "stopPort", "waiting for thread termination " & ReadThread.ThreadState)
 
-            Threading.Thread.Sleep(BUFFER_LEN)
+            Threading.Thread.Sleep(100)
         End While
 
         If m_serialPort.IsOpen = True Then
             m_serialPort.Close()
             While m_serialPort.IsOpen
                 Logging.logText(Me, "stopPort", "waiting for port closing")
-                Threading.Thread.Sleep(BUFFER_LEN)
+                Threading.Thread.Sleep(100)
             End While
         End If
         Logging.logExit(Me, "stopPort")

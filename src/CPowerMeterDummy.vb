@@ -8,20 +8,20 @@ Public Class CPowerMeterDummy
         Public Overrides Sub run()
             Logging.logEntry(Me, "run")
 
-            Dim power_ACC As Single
+            Dim temp As Single
             While Not m_stopReadThread
                 Try
                     ' read acutal values
-                    Dim speed As Single = 10.0 + Rnd() * 5.0
-                    Dim temp As Single = Rnd() * 20.0
+                    Dim U As Single = 10.0 + Rnd() * 5.0
+                    Dim I As Single = Rnd() * 20.0
 
-                    Dim average As Single = Rnd() * 300.0
-                    Dim actual As Single = Rnd() * 1000.0
-                    Dim ref As Single = Rnd() * 500.0
+                    Dim P As Single = Rnd() * 300.0
+                    Dim kWh As Single = Rnd() * 1000.0
+                    Dim Ah As Single = Rnd() * 500.0
 
                     Dim listeners As Collections.IEnumerator = getListeners()
                     While listeners.MoveNext()
-                        listeners.Current.processData(speed, temp, average, actual, ref, power_ACC)
+                        listeners.Current.processData(U, I, P, kWh, Ah, temp)
                     End While
 
                     Thread.Sleep(1000)

@@ -66,11 +66,11 @@ Public Class CPowerMeterVALRITRO
         ' Operates on m_buffer
         '
         Dim retVal As Boolean = False
-        Dim directAve As Single
-        Dim directFwd As Single
-        Dim directRef As Single
-        Dim directR As Single
-        Dim appP As Single
+        Dim I As Single
+        Dim kWh As Single
+        Dim Ah As Single
+        Dim P As Single
+        Dim temp As Single
         Dim listeners As Collections.IEnumerator
 
         Dim vals() As String = m_buffer.Split(CMD_DEL)
@@ -79,17 +79,16 @@ Public Class CPowerMeterVALRITRO
         If vals.Length = 7 Then
             ' Val reads the leading number and stops at the first invalid character, so a trailing
             ' CR in the last field gives no error; it always uses "." as the decimal separator.
-            Dim slot As Single = Val(vals(1))
-            directAve = Val(vals(2))
-            directR = Val(vals(3))
-            directFwd = Val(vals(4))
-            directRef = Val(vals(5))
-            appP = Val(vals(6))
+            Dim U As Single = Val(vals(1))
+            I = Val(vals(2))
+            P = Val(vals(3))
+            kWh = Val(vals(4))
+            Ah = Val(vals(5))
+            temp = Val(vals(6))
             listeners = getListeners()
             While listeners.MoveNext()
-                ' Runs on the read thread. Argument order is slot, average, ratio, forward,
-                ' reflected, apparent.
-                listeners.Current.processData(slot, directAve, directR, directFwd, directRef, appP)
+                ' Runs on the read thread.
+                listeners.Current.processData(U, I, P, kWh, Ah, temp)
             End While
         End If
         Return retVal
